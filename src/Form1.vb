@@ -41,6 +41,9 @@ Public Class Form1
         End If
 
     End Sub
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        MyOffSet = e.Location
+    End Sub
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         Me.WindowState = FormWindowState.Minimized
     End Sub
