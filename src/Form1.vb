@@ -66,12 +66,10 @@ Public Class Form1
         Dim Key As Microsoft.Win32.RegistryKey
         Dim fspath As String
         ' The EXE Path under this key only sets the folder the browse dialog starts in. Without
-        ' the key the form closes, so browsing never starts.
+        ' the key the user is warned and the dialog still opens.
         Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\9.0\")
         If Key Is Nothing Then
             MsgBox("Flight Simulator is not installed or it is not registered correctly in the registry. No worries, just manually browse for your FS folder and aircraft folder.", MsgBoxStyle.Exclamation, "FS2004 is not installed or registered correctly")
-            Me.Close()
-            Exit Sub
         Else
             ' Finally closes the key even if GetValue throws.
             Try
