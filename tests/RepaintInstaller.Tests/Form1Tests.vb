@@ -12,7 +12,7 @@ Public Class Form1Tests
     Private Shared Function NewFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
-        File.WriteAllText(Path.Combine(folder, "settings.cfg"), "Test repaint" & vbCrLf & "texture.test" & vbCrLf & "title=Test repaint" & vbCrLf & "texture=test")
+        File.WriteAllText(Path.Combine(folder, "settings.cfg"), "Test repaint" & vbLf & "texture.test" & vbLf & "title=Test repaint" & vbLf & "texture=test")
         Return folder
     End Function
 
@@ -31,23 +31,36 @@ Public Class Form1Tests
         Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
     End Function
 
-    ' Starts a timer that closes the first open form of the given type, so that a modal dialog
-    ' opened by the code under test returns. Reports whether it found one.
-    Private Shared Function CloseWhenOpen(ByVal type As Type, ByVal result As DialogResult) As Func(Of Boolean)
-        Dim found As Boolean = False
+    ' Starts a timer that closes each dialog that opens over the form with the given result, until
+    ' the form is disposed, so that no modal dialog keeps a test waiting. Reports the first dialog.
+    Private Shared Function CloseWhenOpen(ByVal form As Form1, ByVal result As DialogResult) As Func(Of Form)
+        Dim first As Form = Nothing
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
+                                   If form.IsDisposed Then timer.Stop()
                                    For Each open As Form In Application.OpenForms
-                                       If type.IsInstanceOfType(open) Then
-                                           found = True
-                                           timer.Stop()
+                                       If Not TypeOf open Is Form1 Then
+                                           If first Is Nothing Then first = open
                                            open.DialogResult = result
                                            Exit For
                                        End If
                                    Next
                                End Sub
         timer.Start()
-        Return Function() found
+        Return Function() first
+    End Function
+
+    ' Stands in for the simulator's setup: registers the folder as the simulator's in a registry of
+    ' the test's own, with an aircraft folder holding the given aircraft.cfg.
+    Private Shared Function NewSimulator(ByVal aircraftCfg As String) As String
+        Dim simulator As String = NewFolder()
+        Directory.CreateDirectory(Path.Combine(simulator, "aircraft"))
+        File.WriteAllText(Path.Combine(simulator, "aircraft", "aircraft.cfg"), aircraftCfg)
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(simulator, "registry"))
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\9.0")
+            key.SetValue("EXE Path", simulator)
+        End Using
+        Return simulator
     End Function
 
     <Fact>
@@ -99,10 +112,21 @@ Public Class Form1Tests
         Using form As Form1 = NewForm(NewFolder())
             form.Show()
             form.TextBox1.Text = "*sylemexstaff"
-            Dim opened As Func(Of Boolean) = CloseWhenOpen(GetType(Form2), DialogResult.Cancel)
+            Dim dialog As Func(Of Form) = CloseWhenOpen(form, DialogResult.Cancel)
             Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
-            Assert.True(opened())
+            Assert.IsType(Of Form2)(dialog())
             Assert.Equal("", form.TextBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BrowseShowsTheChosenAircraftFolder()
+        Dim aircraft As String = Path.Combine(NewSimulator("[fltsim.0]"), "aircraft")
+        Using form As Form1 = NewForm(NewFolder())
+            form.Show()
+            CloseWhenOpen(form, DialogResult.OK)
+            Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
+            Assert.Equal(aircraft, Path.GetFullPath(form.TextBox1.Text))
         End Using
     End Sub
 End Class
