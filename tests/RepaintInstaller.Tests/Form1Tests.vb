@@ -129,4 +129,34 @@ Public Class Form1Tests
             Assert.Equal(aircraft, Path.GetFullPath(form.TextBox1.Text))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub InstallMovesTheTextureAndAppendsTheNextEntry()
+        Dim program As String = NewFolder()
+        Dim texture As String = Path.Combine(program, "Texture", "texture.test")
+        Directory.CreateDirectory(texture)
+        File.WriteAllText(Path.Combine(texture, "test_t.bmp"), "")
+        Dim cfg As String = ""
+        For n As Integer = 0 To 11
+            cfg &= "[fltsim." & n & "]" & vbLf & "title=Aircraft " & n & vbLf
+        Next
+        Dim aircraft As String = Path.Combine(NewSimulator(cfg), "aircraft")
+        Using form As Form1 = NewForm(program)
+            form.Show()
+            CloseWhenOpen(form, DialogResult.OK)
+            Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
+            Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
+            Dim deadline As Date = Now.AddSeconds(10)
+            Do While form.Label3.Text = "Test repaint" AndAlso Now < deadline
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+            Assert.Equal("The repaint has been successfully installed", form.Label3.Text)
+            Assert.True(form.Label3.Font.Bold)
+        End Using
+        Assert.True(File.Exists(Path.Combine(aircraft, "texture.test", "test_t.bmp")))
+        Assert.False(Directory.Exists(texture))
+        Dim nl As String = Environment.NewLine
+        Assert.Equal(cfg & nl & "[fltsim.12]" & nl & "title=Test repaint" & vbLf & "texture=test" & nl, File.ReadAllText(Path.Combine(aircraft, "aircraft.cfg")))
+    End Sub
 End Class
