@@ -25,9 +25,13 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim reader As StreamReader = New StreamReader(path + "\settings.cfg")
-        Label3.Text = reader.ReadLine
-        reader.Close()
+        If System.IO.File.Exists(path + "\settings.cfg") = True Then
+            Dim reader As StreamReader = New StreamReader(path + "\settings.cfg")
+            Label3.Text = reader.ReadLine
+            reader.Close()
+        Else
+            MsgBox("The settings.cfg seems to be missing, please make sure you did not move it.", MsgBoxStyle.Exclamation, "Settings.cfg")
+        End If
     End Sub
 
     ''' <summary>
