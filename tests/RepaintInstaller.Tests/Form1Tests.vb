@@ -37,7 +37,10 @@ Public Class Form1Tests
         Dim first As Form = Nothing
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   If form.IsDisposed Then timer.Stop()
+                                   If form.IsDisposed Then
+                                       timer.Stop()
+                                       Return
+                                   End If
                                    For Each open As Form In Application.OpenForms
                                        If Not TypeOf open Is Form1 Then
                                            If first Is Nothing Then first = open
@@ -127,6 +130,14 @@ Public Class Form1Tests
             CloseWhenOpen(form, DialogResult.OK)
             Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
             Assert.Equal(aircraft, Path.GetFullPath(form.TextBox1.Text))
+        End Using
+        ' Without the simulator's key the user is warned and may still browse.
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\9.0")
+        Using form As Form1 = NewForm(NewFolder())
+            form.Show()
+            CloseWhenOpen(form, DialogResult.OK)
+            Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
+            Assert.False(form.IsDisposed)
         End Using
     End Sub
 
