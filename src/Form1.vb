@@ -100,7 +100,7 @@ Public Class Form1
     End Sub
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         PictureBox2.Image = My.Resources.install
-        If TextBox1.Text = Nothing Then
+        If TextBox1.Text = Nothing Or TextBox1.Text <> FolderBrowserDialog1.SelectedPath Then
             MsgBox("You must browse for the aircraft folder", MsgBoxStyle.Exclamation, "Aircraft Folder")
         Else
             write()
@@ -173,10 +173,10 @@ Public Class Form1
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         If Directory.Exists(path + "\Texture\" + texture) = True Then
             Dim fs As String = FolderBrowserDialog1.SelectedPath
-            ' Every subfolder of Texture is moved, not copied, to the aircraft folder under the
-            ' texture name. After one run the source folder is gone, so a repeat install takes the
-            ' missing-folder branch.
-            For Each dirPath In My.Computer.FileSystem.GetDirectories(path + "\Texture\")
+            ' The subfolder of Texture with the texture name is moved, not copied, to the aircraft
+            ' folder under that name. After one run the source folder is gone, so a repeat install
+            ' takes the missing-folder branch.
+            For Each dirPath In My.Computer.FileSystem.GetDirectories(path + "\Texture\", FileIO.SearchOption.SearchTopLevelOnly, texture)
                 My.Computer.FileSystem.MoveDirectory(dirPath, fs + "\" + texture)
             Next
         Else
@@ -190,7 +190,10 @@ Public Class Form1
     ''' Runs on the UI thread, where the RichTextBox and Label controls can be read and changed.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        If cancel = False Then
+        If e.Error IsNot Nothing Then
+            ' A failed move leaves aircraft.cfg unchanged.
+            MsgBox(e.Error.Message, MsgBoxStyle.Exclamation, "Texture Folder")
+        ElseIf cancel = False Then
             ' The checks must run in ascending order. "fltsim.1" also matches inside "fltsim.10",
             ' and only a later, higher check can overwrite it. The last match wins, so value ends
             ' as the highest number from 0 to 101 found anywhere in the text.

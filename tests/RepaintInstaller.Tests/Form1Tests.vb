@@ -143,10 +143,19 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub InstallMovesTheTextureAndAppendsTheNextEntry()
+        ' Text typed into the box is no browsed folder.
+        Using form As Form1 = NewForm(NewFolder())
+            form.Show()
+            form.TextBox1.Text = "typed"
+            Dim dialog As Func(Of Form) = CloseWhenOpen(form, DialogResult.OK)
+            Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
+            Assert.Equal("Aircraft Folder", dialog().Text)
+        End Using
         Dim program As String = NewFolder()
         Dim texture As String = Path.Combine(program, "Texture", "texture.test")
         Directory.CreateDirectory(texture)
         File.WriteAllText(Path.Combine(texture, "test_t.bmp"), "")
+        Directory.CreateDirectory(Path.Combine(program, "Texture", "other"))
         Dim cfg As String = ""
         For n As Integer = 0 To 11
             cfg &= "[fltsim." & n & "]" & vbLf & "title=Aircraft " & n & vbLf
@@ -164,10 +173,21 @@ Public Class Form1Tests
             Loop
             Assert.Equal("The repaint has been successfully installed", form.Label3.Text)
             Assert.True(form.Label3.Font.Bold)
+            Assert.True(File.Exists(Path.Combine(aircraft, "texture.test", "test_t.bmp")))
+            Assert.False(Directory.Exists(texture))
+            Assert.True(Directory.Exists(Path.Combine(program, "Texture", "other")))
+            Dim nl As String = Environment.NewLine
+            Dim installed As String = cfg & nl & "[fltsim.12]" & nl & "title=Test repaint" & vbLf & "texture=test" & nl
+            Assert.Equal(installed, File.ReadAllText(Path.Combine(aircraft, "aircraft.cfg")))
+            ' A failed move is reported and leaves aircraft.cfg as it was.
+            Directory.CreateDirectory(texture)
+            File.WriteAllText(Path.Combine(texture, "test_t.bmp"), "")
+            Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
+            Do While form.BackgroundWorker1.IsBusy
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+            Assert.Equal(installed, File.ReadAllText(Path.Combine(aircraft, "aircraft.cfg")))
         End Using
-        Assert.True(File.Exists(Path.Combine(aircraft, "texture.test", "test_t.bmp")))
-        Assert.False(Directory.Exists(texture))
-        Dim nl As String = Environment.NewLine
-        Assert.Equal(cfg & nl & "[fltsim.12]" & nl & "title=Test repaint" & vbLf & "texture=test" & nl, File.ReadAllText(Path.Combine(aircraft, "aircraft.cfg")))
     End Sub
 End Class
