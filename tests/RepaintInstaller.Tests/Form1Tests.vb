@@ -66,6 +66,15 @@ Public Class Form1Tests
         Return simulator
     End Function
 
+    ' Lets the form handle its events until the install's worker has finished and reported.
+    Private Shared Sub WaitForInstall(ByVal form As Form1)
+        Dim deadline As Date = Now.AddSeconds(10)
+        Do While form.BackgroundWorker1.IsBusy AndAlso Now < deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
     <Fact>
     Public Sub StartShowsTheFirstLineOfSettingsAndFadesIn()
         Using form As Form1 = NewForm(NewFolder())
@@ -166,11 +175,7 @@ Public Class Form1Tests
             CloseWhenOpen(form, DialogResult.OK)
             Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
             Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
-            Dim deadline As Date = Now.AddSeconds(10)
-            Do While form.Label3.Text = "Test repaint" AndAlso Now < deadline
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            Loop
+            WaitForInstall(form)
             Assert.Equal("The repaint has been successfully installed", form.Label3.Text)
             Assert.True(form.Label3.Font.Bold)
             Assert.True(File.Exists(Path.Combine(aircraft, "texture.test", "test_t.bmp")))
@@ -183,10 +188,7 @@ Public Class Form1Tests
             Directory.CreateDirectory(texture)
             File.WriteAllText(Path.Combine(texture, "test_t.bmp"), "")
             Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
-            Do While form.BackgroundWorker1.IsBusy
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            Loop
+            WaitForInstall(form)
             Assert.Equal(installed, File.ReadAllText(Path.Combine(aircraft, "aircraft.cfg")))
         End Using
     End Sub
